@@ -47,6 +47,8 @@ Friend Module Ui
         End If
         Main.LastSelectedViewSnapshot = ""
         CallPrivate(Main, "ViewRegistry")
+        ' Load then takes the first character of this registry value, which stubs/registry holds.
+        Xunit.Assert.NotEmpty(CStr(CPR.My.MyProject.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\Microsoft\Internet Explorer", "Version", Nothing)))
     End Sub
 
     Public Function NewFolder() As String
