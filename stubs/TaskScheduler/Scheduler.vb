@@ -11,12 +11,16 @@ End Class
 Public Class Tasks
     Implements IEnumerable
 
-    Friend Shared Function TaskFile(ByVal name As String) As String
-        Dim folder As String = Environment.GetEnvironmentVariable("CPR_TASKS")
-        If String.IsNullOrEmpty(folder) Then
-            folder = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "CPR Tasks")
+    Private Shared Function Folder() As String
+        Dim tasksFolder As String = Environment.GetEnvironmentVariable("CPR_TASKS")
+        If String.IsNullOrEmpty(tasksFolder) Then
+            tasksFolder = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "CPR Tasks")
         End If
-        Return Path.Combine(Directory.CreateDirectory(folder).FullName, name & ".job")
+        Return Directory.CreateDirectory(tasksFolder).FullName
+    End Function
+
+    Friend Shared Function TaskFile(ByVal name As String) As String
+        Return Path.Combine(Folder(), name & ".job")
     End Function
 
     ''' <summary>The saved task of that name, or Nothing.</summary>
@@ -39,7 +43,7 @@ Public Class Tasks
     End Sub
 
     Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-        Return Directory.GetFiles(Path.GetDirectoryName(TaskFile("")), "*.job").Select(Function(f) Item(Path.GetFileNameWithoutExtension(f))).GetEnumerator()
+        Return Directory.GetFiles(Folder(), "*.job").Select(Function(f) Item(Path.GetFileNameWithoutExtension(f))).GetEnumerator()
     End Function
 End Class
 
