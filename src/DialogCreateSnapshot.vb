@@ -67,11 +67,14 @@ Public Class DialogCreateSnapshot
             ' Else create a snapshot in the report engine
             Me.Enabled = False
             ' The form is disabled during the call so the name and buttons cannot be used again
-            ' until it returns.
-            FrmIntrusionIdentikit.mySnapshotComobj.CreateSnapshot(TxtSnapshotName.Text, varDefStoreLocation, varDefPlicyDoc, varDefcolMarkedFiles)
+            ' until it returns, whether or not the call succeeds.
+            Try
+                FrmIntrusionIdentikit.mySnapshotComobj.CreateSnapshot(TxtSnapshotName.Text, varDefStoreLocation, varDefPlicyDoc, varDefcolMarkedFiles)
+            Finally
+                Me.Enabled = True
+            End Try
             'Clear snapshot name in txtbox
             TxtSnapshotName.Text = ""
-            Me.Enabled = True
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
         End If

@@ -22,10 +22,10 @@ Public Class DialogDeleteSnapshot
         OK_Button.Enabled = False
         'Load snapshot lists
         LoadSnapshotList()
-        ' FindString takes the first item starting with the text, ignoring case, so "Snap" can
+        ' FindStringExact takes the item with the whole name, ignoring case, so "Snap" does not
         ' preselect "Snap2".
-        If (FrmIntrusionIdentikit.LastSelectedViewSnapshot <> "") And (SnapshotList.FindString(FrmIntrusionIdentikit.LastSelectedViewSnapshot) <> -1) Then
-            SnapshotList.SelectedIndex = SnapshotList.FindString(FrmIntrusionIdentikit.LastSelectedViewSnapshot)
+        If (FrmIntrusionIdentikit.LastSelectedViewSnapshot <> "") And (SnapshotList.FindStringExact(FrmIntrusionIdentikit.LastSelectedViewSnapshot) <> -1) Then
+            SnapshotList.SelectedIndex = SnapshotList.FindStringExact(FrmIntrusionIdentikit.LastSelectedViewSnapshot)
         Else
             ' No item is selected here, so OK stays disabled until the user picks one.
             SnapshotList.Text = LocalRM.GetString("DialogDeleteSnapshot.SnapshotList_TEXT")

@@ -10,10 +10,10 @@ Public Class DialogRestoreSnapshot
         OK_Button.Enabled = False
         LoadSnapshotList()
 
-        ' FindString matches by prefix and ignores case, so the first item starting with the
-        ' stored name is selected.
-        If (CPR.FrmIntrusionIdentikit.LastSelectedViewSnapshot <> "") And (Me.SnapshotList.FindString(CPR.FrmIntrusionIdentikit.LastSelectedViewSnapshot) <> -1) Then
-            Me.SnapshotList.SelectedIndex = Me.SnapshotList.FindString(CPR.FrmIntrusionIdentikit.LastSelectedViewSnapshot)
+        ' FindStringExact matches the whole name and ignores case, so the item with the stored
+        ' name is selected.
+        If (CPR.FrmIntrusionIdentikit.LastSelectedViewSnapshot <> "") And (Me.SnapshotList.FindStringExact(CPR.FrmIntrusionIdentikit.LastSelectedViewSnapshot) <> -1) Then
+            Me.SnapshotList.SelectedIndex = Me.SnapshotList.FindStringExact(CPR.FrmIntrusionIdentikit.LastSelectedViewSnapshot)
         Else
             ' Without a match, OK stays disabled until the user selects an item.
             Me.SnapshotList.Text = LocalRM.GetString("DialogRestoreSnapshot.SnapshotList_TEXT")
@@ -58,10 +58,12 @@ Public Class DialogRestoreSnapshot
         'Disabled form for not select another snapshot during the restore process
         Me.Enabled = False
         ' The restore uses the combo box text, which may have been typed rather than picked.
-        FrmIntrusionIdentikit.mySnapshotComobj.RestoreSnapshot(SnapshotList.Text)
-
-        'Enabled form after restore process
-        Me.Enabled = True
+        Try
+            FrmIntrusionIdentikit.mySnapshotComobj.RestoreSnapshot(SnapshotList.Text)
+        Finally
+            'Enabled form after restore process
+            Me.Enabled = True
+        End Try
 
         Me.Close()
     End Sub

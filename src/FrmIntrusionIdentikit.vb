@@ -291,8 +291,8 @@ Public Class FrmIntrusionIdentikit
                 ViewRegistry()
                 Dim ieversion As String = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\Microsoft\Internet Explorer", "Version", Nothing)
                 ' Only the first character of the version value is checked. Any value starting
-                ' with "7" sets the flag.
-                If ieversion.Substring(0, 1) = "7" Then
+                ' with "7" sets the flag; an absent value leaves it unset.
+                If ieversion <> "" AndAlso ieversion.Substring(0, 1) = "7" Then
                     IEversion7 = True
                 End If
 
@@ -473,9 +473,9 @@ Public Class FrmIntrusionIdentikit
         LstSnapshotList.Enabled = True
 
         'Re select snapshot if snapshot was selected
-        If LastSelectedViewSnapshot <> "" And LstSnapshotList.FindString(LastSelectedViewSnapshot) <> -1 Then
+        If LastSelectedViewSnapshot <> "" And LstSnapshotList.FindStringExact(LastSelectedViewSnapshot) <> -1 Then
 
-            LstSnapshotList.SetSelected(LstSnapshotList.FindString(LastSelectedViewSnapshot), True)
+            LstSnapshotList.SetSelected(LstSnapshotList.FindStringExact(LastSelectedViewSnapshot), True)
         End If
 
 

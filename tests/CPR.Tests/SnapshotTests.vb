@@ -105,15 +105,20 @@ Public Class SnapshotTests
                    Take("Two")
                    Take("Three")
                    Ui.LoadBehindLicence()
-                   Dim shown As String = Nothing
+                   Dim shown As New List(Of String)
+                   Dim said As New List(Of String)
+                   Dim typeAndOk = Function(maximum As String) CType(Sub(f As Form)
+                                                                          Dim dialog = CType(f, DialogManageProfiles)
+                                                                          shown.Add(dialog.TxtMngProMaxSnap.Text)
+                                                                          dialog.TxtMngProMaxSnap.Text = maximum
+                                                                          dialog.OK_Button.PerformClick()
+                                                                      End Sub, Action(Of Form))
                    Assert.True(Ui.Answer(Sub() Ui.Main.ManageMaximumToolStripMenuItem.PerformClick(),
-                                         Sub(f)
-                                             Dim dialog = CType(f, DialogManageProfiles)
-                                             shown = dialog.TxtMngProMaxSnap.Text
-                                             dialog.TxtMngProMaxSnap.Text = "2"
-                                             dialog.OK_Button.PerformClick()
-                                         End Sub))
-                   Assert.Equal("10", shown)
+                                         typeAndOk("abc"), Ui.Reply(said, DialogResult.OK),
+                                         typeAndOk("-1"), Ui.Reply(said, DialogResult.OK),
+                                         typeAndOk("2")))
+                   Assert.Equal({"10", "abc", "-1"}, shown)
+                   Assert.Equal({Ui.Strings("DialogManageProfiles.MSG_1"), Ui.Strings("DialogManageProfiles.MSG_1")}, said)
                    Assert.Equal({"Two", "Three"}, Listed())
                    Take("Four")
                    Assert.Equal(3, Ui.Main.mySnapshotComobj.GetSnapshotCount())
