@@ -239,32 +239,29 @@ Public Class FrmIntrusionIdentikit
                 CurrentPath = CStringToVBString(mySnapshotComobj.GetDataFolder)
                 RestorePath = CStringToVBString(mySnapshotComobj.GetRestoreFolder)
                 'to check if its Bin or not
-                Dim mywords As System.Collections.IEnumerator
-                Dim myarry() As String
+                Dim partEnumerator As System.Collections.IEnumerator
+                Dim pathParts() As String
 
-                Dim i As Int16
-                Dim newarry As String
+                Dim lastPart As String
 
                 ' Only the last segment after splitting on "\" is compared. A path ending in "\"
                 ' has an empty last segment, so it never matches "Bin".
-                myarry = CurrentPath.Split("\")
-                mywords = myarry.GetEnumerator
-                newarry = ""
+                pathParts = CurrentPath.Split("\")
+                partEnumerator = pathParts.GetEnumerator
+                lastPart = ""
 
 
-                While mywords.MoveNext
-                    newarry = mywords.Current.ToString
+                While partEnumerator.MoveNext
+                    lastPart = partEnumerator.Current.ToString
                 End While
 
-                If newarry = "Bin" Then
+                If lastPart = "Bin" Then
                     ' This drops "Bin" plus the preceding character. For example, "C:\CPR\Bin"
                     ' becomes "C:\CPR".
                     CurrentPath = CurrentPath.Substring(0, CurrentPath.Length - 4)
                 End If
 
                 'check if its Bin or not end
-
-                i = 1
 
                 ' ObjPath is concatenated with file names directly, so it is expected to end in a
                 ' separator.
@@ -437,8 +434,8 @@ Public Class FrmIntrusionIdentikit
     Private Sub LoadSnapshotList(ByVal switch As Int16)
 
         Dim i As Integer
-        Dim tempt As String
-        Dim tempt2 As String
+        Dim snapshotName As String
+        Dim creationTime As String
         LstSnapshotList.Items.Clear()
         LstSnapshotTime.Items.Clear()
 
@@ -448,14 +445,14 @@ Public Class FrmIntrusionIdentikit
         ' Names and times are inserted at the same index, so row i of both lists describes the
         ' same snapshot.
         For i = 0 To mySnapshotCount - 1
-            tempt = mySnapshotComobj.GetSnapshotName(i)
-            LstSnapshotList.Items.Insert(i, tempt)
-            tempt2 = mySnapshotComobj.GetSnapshotProperty(tempt, "CreationTime")
+            snapshotName = mySnapshotComobj.GetSnapshotName(i)
+            LstSnapshotList.Items.Insert(i, snapshotName)
+            creationTime = mySnapshotComobj.GetSnapshotProperty(snapshotName, "CreationTime")
             ' A creation time of "0" is shown as an empty row so the two lists stay aligned.
-            If tempt2 = "0" Then
-                tempt2 = ""
+            If creationTime = "0" Then
+                creationTime = ""
             End If
-            LstSnapshotTime.Items.Insert(i, tempt2)
+            LstSnapshotTime.Items.Insert(i, creationTime)
 
         Next
 
