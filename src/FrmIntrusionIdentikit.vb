@@ -346,8 +346,6 @@ Public Class FrmIntrusionIdentikit
 
                 If infoDataNode.Name = "ApplicationInfo" Then
 
-                    Dim InfoitemNode As New ListViewItem
-
                     ' Traverse attributes of current infoDataNode
                     If (infoDataNode.Attributes.Count > 0) Then
 
@@ -359,8 +357,6 @@ Public Class FrmIntrusionIdentikit
                             End If
                         Next
                     End If
-
-                    InfoitemNode.UseItemStyleForSubItems = True
 
                 End If
             Next
