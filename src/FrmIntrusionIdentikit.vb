@@ -639,12 +639,12 @@ Public Class FrmIntrusionIdentikit
         Private hidenFilename As String
 
         ''' <summary>
-        ''' nName is stored as the hidden file name and hName as the display text.
+        ''' The hidden file name comes first, then the display text.
         ''' </summary>
-        Public Sub New(ByVal nName As String, ByVal hName As String)
+        Public Sub New(ByVal fileName As String, ByVal nodeText As String)
 
-            displayNodeText = hName
-            hidenFilename = nName
+            displayNodeText = nodeText
+            hidenFilename = fileName
 
         End Sub
         Public ReadOnly Property realNodeName() As String
