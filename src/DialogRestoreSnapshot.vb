@@ -39,10 +39,10 @@ Public Class DialogRestoreSnapshot
         'Clear the ComboBox to avoid duplicate Items after deletion of one or more Snapshots
         Me.SnapshotList.Items.Clear()
 
-        SnapCount = CType(FrmIntrusionIdentikit.mySnapshotComobj.GetSnapshotCount, Integer)
+        SnapCount = FrmIntrusionIdentikit.mySnapshotComobj.GetSnapshotCount
 
         For I = 0 To SnapCount - 1
-            SnapName = CType(FrmIntrusionIdentikit.mySnapshotComobj.GetSnapshotName(I), String)
+            SnapName = FrmIntrusionIdentikit.mySnapshotComobj.GetSnapshotName(I)
             SnapshotList.Items.Insert(I, SnapName)
         Next I
 
