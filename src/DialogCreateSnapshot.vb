@@ -55,13 +55,13 @@ Public Class DialogCreateSnapshot
 
         'If the snapshot name is empty MsgBox Message
         If TxtSnapshotName.Text = "" Then
-            MsgBox(LocalRM.GetString("DialogCreateSnapshot.MSG_1"), MsgBoxStyle.OkOnly + MsgBoxStyle.OkOnly, LocalRM.GetString("Program_Title"))
+            MsgBox(LocalRM.GetString("DialogCreateSnapshot.MSG_1"), MsgBoxStyle.OkOnly, LocalRM.GetString("Program_Title"))
         ElseIf TxtSnapshotName.Text.Contains("<") Or TxtSnapshotName.Text.Contains(">") Or _
             TxtSnapshotName.Text.Contains("&") Or TxtSnapshotName.Text.Contains("""") Or _
             TxtSnapshotName.Text.Contains("'") Then
             ' Names containing < > & " or ' are refused, for example "Mon & Tue". The dialog stays
             ' open for correction, as it does for an empty name.
-            MsgBox(LocalRM.GetString("DialogCreateSnapshot.MSG_2"), MsgBoxStyle.OkOnly + MsgBoxStyle.OkOnly, LocalRM.GetString("Program_Title"))
+            MsgBox(LocalRM.GetString("DialogCreateSnapshot.MSG_2"), MsgBoxStyle.OkOnly, LocalRM.GetString("Program_Title"))
             Exit Sub
         Else
             ' Else create a snapshot in the report engine
