@@ -12,13 +12,13 @@ Public Class DialogManageProfiles
     End Sub
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        Dim VarTmp As Short
+        Dim VarMaxSnapshots As Short
         ' Text that is not a number from 0 to 32767 is refused and the dialog stays open.
-        If Not Short.TryParse(Me.TxtMngProMaxSnap.Text, VarTmp) OrElse VarTmp < 0 Then
+        If Not Short.TryParse(Me.TxtMngProMaxSnap.Text, VarMaxSnapshots) OrElse VarMaxSnapshots < 0 Then
             MsgBox(LocalRM.GetString("DialogManageProfiles.MSG_1"), MsgBoxStyle.OkOnly, LocalRM.GetString("Program_Title"))
             Exit Sub
         End If
-        FrmIntrusionIdentikit.mySnapshotComobj.SetProfileProperty("MaxShaphots", VarTmp)
+        FrmIntrusionIdentikit.mySnapshotComobj.SetProfileProperty("MaxShaphots", VarMaxSnapshots)
         ' Reading the property back shows the value the COM object actually kept.
         Me.TxtMngProMaxSnap.Text = FrmIntrusionIdentikit.mySnapshotComobj.GetProfileProperty("MaxShaphots").ToString()
 
